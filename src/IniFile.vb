@@ -10,8 +10,10 @@ Public Class IniFile
     ''' The same entry point is declared again with a raw buffer. Key lists come back as
     ''' null-separated entries, and a StringBuilder would cut them off at the first null.
     ''' </summary>
-    Private Declare Function GetPrivateProfileStringB Lib "KERNEL32" Alias "GetPrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As IntPtr, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
-    Private Declare Function WritePrivateProfileString Lib "KERNEL32" Alias "WritePrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
+    Private Declare Function GetPrivateProfileStringB Lib "KERNEL32" Alias "GetPrivateProfileStringA" (ByVal lpApplicationName As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpKeyName As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpDefault As String, ByVal lpReturnedString As IntPtr, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
+    ' Here and in the declaration above, arguments that may be vbNullString are passed as LPStr:
+    ' Mono's default marshalling of a Declare string (VBByRefStr) fails on a null string.
+    Private Declare Function WritePrivateProfileString Lib "KERNEL32" Alias "WritePrivateProfileStringA" (ByVal lpApplicationName As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpKeyName As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpString As String, ByVal lpFileName As String) As Integer
     Private Declare Function GetPrivateProfileSectionNames Lib "KERNEL32" Alias "GetPrivateProfileSectionNamesA" (ByVal lpszReturnBuffer As IntPtr, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
     Public Shared Sub Wini(ByVal SecN As String, ByVal KeyN As String, ByVal txt As String, ByVal FN As String)
         'SecN Section文字

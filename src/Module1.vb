@@ -12,7 +12,7 @@ Module Module1
 
     ' 設定の読み込み（Form1_Loadの最初に呼ばれる）
     Public Sub Main()
-        iniFN = My.Application.Info.DirectoryPath & "\WebWind2.ini"
+        iniFN = IO.Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().Location) & "\WebWind2.ini"
         Form1.Mode = IniFile.Gini("MainWindow", "MODE", "0", iniFN)
         delayTime = IniFile.Gini("MainWindow", "DELAY", "0", iniFN)
         TitleHelper.SetTitle(Form1)

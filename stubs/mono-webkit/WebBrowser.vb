@@ -82,7 +82,7 @@ Namespace Mono.WebKit
                         Using client As New Net.WebClient()
                             client.DownloadData(address)
                         End Using
-                    Catch ex As Exception
+                    Catch ex As System.Exception
                     End Try
                     host.BeginInvoke(New Action(Of String)(AddressOf Loaded), address)
                 End Sub)

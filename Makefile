@@ -1,4 +1,4 @@
-# ビルド（スタブを含む）、テスト、起動。Mono と Xvfb を使う
+# ビルド（スタブを含む）、テスト、起動。テストは Mono と Xvfb、ウィンドウマネージャ openbox で動く
 ENV = MONO_IOMAP=all MONO_BROWSER_ENGINE=webkit MONO_PATH=$(CURDIR)/stubs/bin LD_LIBRARY_PATH=$(CURDIR)/stubs/bin
 XUNIT = $(HOME)/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe
 
@@ -8,7 +8,7 @@ build:
 	dotnet build tests
 
 test: build
-	$(ENV) xvfb-run -a mono $(XUNIT) tests/bin/Debug/net48/WebWind2.Tests.dll -parallel none -noshadow -appdomains denied
+	$(ENV) xvfb-run -a sh -c 'openbox & sleep 1; mono $(XUNIT) tests/bin/Debug/net48/WebWind2.Tests.dll -parallel none -noshadow -appdomains denied'
 
 run: build
 	$(ENV) mono src/bin/Debug/net48/WebWind2.exe

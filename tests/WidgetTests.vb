@@ -107,4 +107,17 @@ URL=not an address
             Assert.Equal({"/data"}, server.Requests)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ConvSExpandsEscapes()
+        Dim main As Form1 = OpenMain("[W]
+URL=about:blank
+WIDTH=300
+HEIGHT=200
+")
+        main.Button1.PerformClick()
+        Dim widget As frmWW = WWDatas("W").form
+        ' 大文字小文字を問わず、$$ は $、知らない文字は $ を除いて残し、最後の $ は捨てる
+        Assert.Equal("w=300&h=200&$&Z&v=", widget.Conv_S("w=$x&h=$Y&$$&$Z&v=$H$"))
+    End Sub
 End Class

@@ -20,7 +20,7 @@ Public Module Helper
     Public Sub WaitFor(ByVal done As Func(Of Boolean))
         Dim limit As Date = Now.AddSeconds(10)
         While Not done() AndAlso Now < limit
-            For i = 1 To 5 : Application.DoEvents() : Threading.Thread.Sleep(20) : Next
+            Application.DoEvents()
             Threading.Thread.Sleep(10)
         End While
         Assert.True(done())

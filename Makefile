@@ -8,7 +8,7 @@ build:
 	dotnet build tests
 
 test: build
-	$(ENV) xvfb-run -a sh -c 'openbox & sleep 1; mono $(XUNIT) tests/bin/Debug/net48/WebWind2.Tests.dll -parallel none -noshadow -appdomains denied'
+	$(ENV) timeout 900 xvfb-run -a sh -c 'openbox & sleep 1; mono $(XUNIT) tests/bin/Debug/net48/WebWind2.Tests.dll -parallel none -noshadow -appdomains denied'
 
 run: build
 	$(ENV) mono src/bin/Debug/net48/WebWind2.exe

@@ -30,7 +30,7 @@ Public Class Form1
     End Sub
 
     Private Sub Form1_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
-        If ListView1.Items.Count > 0 AndAlso actTitle <> "" Then
+        If ListView1.Items.Count > 0 AndAlso actTitle <> "" AndAlso WWDatas.ContainsKey(actTitle) Then
             ' Num is the entry's position in WWDatasTitle, and that position is also its row index
             ' in the list.
             ListView1.Items(WWDatas.Item(actTitle).Num).Selected = True

@@ -58,25 +58,28 @@ Public Class frmWW
                 Dim wst As IO.StreamReader = New IO.StreamReader(wres.GetResponseStream())
                 Dim wr As String
 
-                While Not wst.EndOfStream
-                    wr = wst.ReadLine()
-                    ' スタート位置判定
-                    Dim schPnt As Integer = InStr(wr, WWDatas.Item(Title).schStartText)
-                    If schPnt > 0 Then
-                        ' InStr is 1-based, so this yields the 0-based index just past the start
-                        ' text. For "ab<x>123</x>" with start "<x>" and end "</x>", it gives
-                        ' 3+3-1=5. The end is then found at 9, and the length is 9-5-1=3, which
-                        ' gives "123".
-                        schPnt = schPnt + WWDatas.Item(Title).schStartText.Length - 1
-                        ' Only the first line containing the start text is used. If the end text
-                        ' is missing, the length is negative, the call throws, and control goes to
-                        ' the Catch.
-                        schText = wr.Substring(schPnt, InStr(schPnt, wr, WWDatas.Item(Title).schEndText) - schPnt - 1)
-                        Exit While
-                    End If
-                End While
-                wst.Close()
-                wres.Close()
+                Try
+                    While Not wst.EndOfStream
+                        wr = wst.ReadLine()
+                        ' スタート位置判定
+                        Dim schPnt As Integer = InStr(wr, WWDatas.Item(Title).schStartText)
+                        If schPnt > 0 Then
+                            ' InStr is 1-based, so this yields the 0-based index just past the start
+                            ' text. For "ab<x>123</x>" with start "<x>" and end "</x>", it gives
+                            ' 3+3-1=5. The end is then found at 9, and the length is 9-5-1=3, which
+                            ' gives "123".
+                            schPnt = schPnt + WWDatas.Item(Title).schStartText.Length - 1
+                            ' Only the first line containing the start text is used. If the end text
+                            ' is missing, the length is negative, the call throws, and control goes
+                            ' through the Finally, which closes the reader and response, to the Catch.
+                            schText = wr.Substring(schPnt, InStr(schPnt, wr, WWDatas.Item(Title).schEndText) - schPnt - 1)
+                            Exit While
+                        End If
+                    End While
+                Finally
+                    wst.Close()
+                    wres.Close()
+                End Try
                 wreq = Nothing
             End If
 

@@ -110,6 +110,14 @@ URL=about:blank
         Assert.Equal({"Clock"}, IniFile.GiniSec(IniPath))
         Assert.Equal({"Clock"}, WWDatasTitle)
         Assert.Equal("Clock", main.ListView1.Items(0).SubItems(1).Text)
+
+        ' 削除した項目を選んでいたメイン画面に、他の画面から戻る
+        Dim other As New Form
+        other.Show()
+        WaitFor(Function() Form.ActiveForm Is other)
+        main.Activate()
+        WaitFor(Function() Form.ActiveForm Is main)
+        other.Dispose()
     End Sub
 
     <Fact>

@@ -79,7 +79,7 @@ static char *key_of(const char *line, char *out) {
     if (*trim(tmp) == ';' || !(eq = strchr(tmp, '='))) return NULL;
     *eq = 0;
     strcpy(out, trim(tmp));
-    return (char *)line + (strchr(line, '=') - line) + 1;
+    return strchr(line, '=') + 1;
 }
 
 /* Index of the section's header line, or -1; *end gets the index after its last line. */

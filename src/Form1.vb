@@ -7,7 +7,6 @@ Public Class Form1
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         '1個選択の制約のため1個のみ
-        Dim wfm As New frmWW
         If ListView1.SelectedIndices.Count > 0 Then
             ' The row index maps into WWDatasTitle because makeList adds rows in that list's
             ' order.

@@ -10,7 +10,6 @@ Public Class frmWW
     ''' very end is dropped. With Width 300, "w=" &amp; divChar &amp; "x" becomes "w=300".
     ''' </summary>
     Public Function Conv_S(ByVal fnc As String) As String
-        Dim wk As String
         Dim temp As String
         Dim temp2 As String
         Dim strLen As Integer

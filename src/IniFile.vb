@@ -103,7 +103,6 @@ Public Class IniFile
         'ヒープからデータを取り出して文字列の配列にして返す関数
         '第1引数ptは確保されたメモリへの参照
         Dim Buf() As Byte
-        Dim UBO As Integer
         Dim su As Integer
         Dim ssu As Integer
         Dim Output As String

@@ -50,10 +50,8 @@ Public Class IniFile
         Dim GPPS As Integer
         ' Values longer than 255 characters come back truncated to fit this buffer.
         Dim strTemp As New StringBuilder("", 256)
-        Dim TempTxt As String
         GPPS = GetPrivateProfileString(SecN, KeyN, DefTxt, strTemp, 256, FN)
-        TempTxt = strTemp.ToString
-        Return TempTxt
+        Return strTemp.ToString
     End Function
     ''' <summary>
     ''' A null key removes the whole section together with all its keys.
